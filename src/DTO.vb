@@ -132,3 +132,16 @@ Friend Class PositionsZuschläge
     Public Property Tagespreis As String
     Public Property NettoPosWert As String
 End Class
+
+''' <summary>
+''' Address of the first ADR record of an exchange file, all as text.
+''' </summary>
+Friend Class AdressDaten
+    Public Property Name1 As String
+    Public Property Name2 As String
+    Public Property Name3 As String
+    Public Property Strasse As String
+    Public Property Land As String
+    Public Property PLZ As String
+    Public Property Ort As String
+End Class
