@@ -555,6 +555,10 @@ Partial Class Form1
         Me.gbPositionsdaten.TabStop = false
         Me.gbPositionsdaten.Text = "Positionsdaten"
         '
+        'bindingSourcePosListe
+        '
+        Me.bindingSourcePosListe.DataSource = GetType(garriLix.PositionsDaten)
+        '
         'dgvPositionsdaten
         '
         Me.dgvPositionsdaten.AllowUserToAddRows = false
