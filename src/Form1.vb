@@ -231,6 +231,24 @@ Public Class Form1
         Dim antwort As String = String.Empty
         Dim dateiname As String = tbUglPfad.Text & "\" & lbDateien.SelectedItem.ToString
         pruef = My.Computer.FileSystem.GetFileInfo(dateiname).Length
+        ' Sizes are in bytes. Files up to 1000000 are read directly, larger files ask first, and
+        ' empty files are refused.
+        If pruef < 1000000 And pruef > 1 Then
+            jaNein = True
+        ElseIf pruef > 1000000 Then
+            antwort = CStr(MessageBox.Show("Die ausgewählte Datei ist größer als eine gewöhnliche UGL Datei." & vbCrLf _
+                                           & "Der Einlesevorgang kann einige Zeit in anspruch nehmen." & vbCrLf _
+                                           & "Möchten Sie die Datei trotzdem einlesen?", "UGL Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
+            ' CStr yields the numeric value of the DialogResult. DialogResult.Yes and vbYes are
+            ' both 6, so the comparison holds.
+            If antwort = vbYes Then
+                jaNein = True
+            Else jaNein = False
+            End If
+        ElseIf pruef < 1 Then
+            jaNein = False
+            Exit Sub
+        End If
         ' Each of the three reads passes the version read again from the same file.
         Dim kpfdat As KopfDaten = UGLServer.ReadKopfdaten(dateiname, UGLServer.ReadVersion(dateiname))
         ' For invoices and credit notes the address group shows totals instead. The boxes move to
@@ -279,23 +297,6 @@ Public Class Form1
             tbSkonto.Visible = False
         End If
 
-        ' Sizes are in bytes. Files up to 1000000 are read directly, larger files ask first, and
-        ' empty files are refused.
-        If pruef < 1000000 And pruef > 1 Then
-            jaNein = True
-        ElseIf pruef > 1000000 Then
-            antwort = CStr(MessageBox.Show("Die ausgewählte Datei ist größer als eine gewöhnliche UGL Datei." & vbCrLf _
-                                           & "Der Einlesevorgang kann einige Zeit in anspruch nehmen." & vbCrLf _
-                                           & "Möchten Sie die Datei trotzdem einlesen?", "UGL Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
-            ' CStr yields the numeric value of the DialogResult. DialogResult.Yes and vbYes are
-            ' both 6, so the comparison holds.
-            If antwort = vbYes Then
-                jaNein = True
-            Else jaNein = False
-            End If
-        ElseIf pruef < 1 Then
-            jaNein = False
-        End If
         If jaNein Then
             tbKundenNr.Text = kpfdat.KundenNr
             tbLieferantenNr.Text = kpfdat.LieferantenNr
