@@ -7,7 +7,6 @@ Public Class FormTests
 
     <Fact>
     Public Sub StartUndSchließen()
-        Auftrag()
         Registry.SetValue(Schlüssel, "LetzterPfad", Ordner)
         Using d As New Dialoge()
             Dim f As New Form1()
