@@ -200,6 +200,8 @@ Public Class Form1
         Try
             'löschen der vorhandenen Daten
             datenLöschen()
+            ' Clearing the list for another folder raises this event with nothing selected.
+            If lbDateien.SelectedItem Is Nothing Then Exit Sub
             fülleKopfDat()
             ' jaNein and rgd are both set by fülleKopfDat, so it has to run before this check and
             ' before fülleAdressDat.

@@ -39,6 +39,10 @@ Public Class FormTests
             Assert.Equal({"Kupfer / DEL 150", "4,20 €"}, {Zelle(f, 2, "Positionstext"), Zelle(f, 2, "NettoGesamtpreis")})
             Assert.Equal("Ende1 Ende2 Ende3 Ende4", Zelle(f, 3, "Positionstext"))
             Assert.Equal("auftrag.ugl", Registry.GetValue(Schlüssel, "AusgewähltesItem", ""))
+            ' Another folder empties the list; on Windows that raises SelectedIndexChanged with
+            ' nothing selected.
+            f.lbDateien.SelectedIndex = -1
+            Application.DoEvents()
             Assert.Empty(d.Titel)
             f.Close()
         End Using
