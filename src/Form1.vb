@@ -370,12 +370,13 @@ Public Class Form1
         Dim filename As String
         Try
             ' DirectoryNotFoundException derives from IOException, so its Catch has to stay first.
-            ' A missing folder falls back to C:\, while any other IO error leaves the list empty.
+            ' A missing folder falls back to C:\, while any other IO error, or a folder that may not
+            ' be listed, leaves the list empty.
             filenames = System.IO.Directory.GetFiles(tbUglPfad.Text)    'Für alle Dateien in diesem Verzeichnis
         Catch ex As System.IO.DirectoryNotFoundException ' Wird ausgelöst wenn durch den oben gewählten Dateipfad kein gültiges Verzeichnis gefunden wird
             tbUglPfad.Text = "C:\" 'Verzeichnis ist nicht vorhanden, daher wird ein gültiges gesucht
             filenames = System.IO.Directory.GetFiles("C:\")
-        Catch ex As System.IO.IOException
+        Catch ex As Exception When TypeOf ex Is System.IO.IOException Or TypeOf ex Is UnauthorizedAccessException
             System.Windows.Forms.MessageBox.Show("Der letzte Pfad konnte nicht verarbeitet werden: " & vbCrLf & ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Exit Sub
         End Try

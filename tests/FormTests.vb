@@ -14,11 +14,22 @@ Public Class FormTests
             Application.DoEvents()
             Assert.True(f.Visible)
             Assert.False(f.IsDisposed)
+            Assert.Empty(d.Titel)
+            ' A folder that the user may not list: a message, an empty list, and the form stays.
+            Dim gesperrt As String = System.IO.Directory.CreateDirectory(System.IO.Path.Combine(Ordner, "gesperrt")).FullName
+            Process.Start("chmod", "000 """ & gesperrt & """").WaitForExit()
+            seteuid(65534)
+            Try
+                Liste(f, gesperrt)
+            Finally
+                seteuid(0)
+            End Try
+            Assert.Equal({f.Text}, d.Titel)
+            Assert.Empty(f.lbDateien.Items)
             Dim größe As String = f.Top & ";" & f.Left & ";" & f.Height & ";" & f.Width
             f.btnSchließen.PerformClick()
             Assert.True(f.IsDisposed)
             Assert.Equal(größe, Registry.GetValue(Schlüssel, "Form1.Size", ""))
-            Assert.Empty(d.Titel)
         End Using
     End Sub
 

@@ -8,6 +8,8 @@ Imports Microsoft.Win32
 Friend Module Ugl
 
     Friend Const Schlüssel As String = "HKEY_CURRENT_USER\Software\ALVEDOR Informationssysteme GmbH\bnwin\garriLix"
+    Friend Declare Function seteuid Lib "libc" (uid As Integer) As Integer
+
     Friend ReadOnly Ordner As String = System.IO.Directory.CreateDirectory(System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName())).FullName
 
     ''' <summary>
@@ -54,11 +56,18 @@ Friend Module Ugl
         Dim f As New Form1()
         f.Show()
         Application.DoEvents()
-        f.tbUglPfad.Text = Ordner
-        GetType(Form1).GetMethod("LeseDateien", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        Liste(f, Ordner)
         Wähle(f, name)
         Return f
     End Function
+
+    ''' <summary>
+    ''' Lists a folder in the form, as the "..." button does with the folder its dialog returns.
+    ''' </summary>
+    Friend Sub Liste(f As Form1, pfad As String)
+        f.tbUglPfad.Text = pfad
+        GetType(Form1).GetMethod("LeseDateien", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+    End Sub
 
     Friend Sub Wähle(f As Form1, name As String)
         f.lbDateien.SelectedItem = name
