@@ -164,10 +164,10 @@ Public Class Form1
 
                 'Datei anzeigen
                 Dim index As Integer
-                ' FindString matches the start of an entry and returns -1 if none fits. Selecting
-                ' an entry raises SelectedIndexChanged, which loads the file.
+                ' FindString matches the start of an entry and returns -1 if none fits; then nothing
+                ' is selected. Selecting an entry raises SelectedIndexChanged, which loads the file.
                 index = lbDateien.FindString(DateiName)
-                lbDateien.SetSelected(index, True)
+                If index <> -1 Then lbDateien.SetSelected(index, True)
             End If
             If (My.Application.CommandLineArgs(1)) IsNot Nothing Then
                 pbALVEDORLogo.Visible = False
@@ -192,8 +192,8 @@ Public Class Form1
             ' Right after LeseDateien nothing is selected, so SelectedItem is Nothing and only the
             ' folder is stored.
             regAddFilesKey.SetValue("LetzterPfad", tbUglPfad.Text & lbDateien.SelectedItem, RegistryValueKind.String)
-            regAddFilesKey.Close()
         End If
+        regAddFilesKey.Close()
     End Sub
 
     Private Sub lbDateien_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbDateien.SelectedIndexChanged
@@ -347,10 +347,13 @@ Public Class Form1
 
     Private Sub füllePosListe()
         Dim dateiname As String = tbUglPfad.Text & "\" & lbDateien.SelectedItem.ToString
-        Dim PosList As List(Of PositionsDaten) = UGLServer.ReadPositionen(dateiname, UGLServer.ReadVersion(dateiname))
         Me.Cursor = Cursors.WaitCursor
-        bindingSourcePosListe.DataSource = PosList
-        Me.Cursor = Cursors.Default
+        Try
+            Dim PosList As List(Of PositionsDaten) = UGLServer.ReadPositionen(dateiname, UGLServer.ReadVersion(dateiname))
+            bindingSourcePosListe.DataSource = PosList
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     ''' <summary>

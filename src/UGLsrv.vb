@@ -283,12 +283,13 @@ Class UGLsrv
         End Try
     End Function
     Friend Function ReadPositionen(ByVal UGLPfad As String, ByVal Version As String) As List(Of PositionsDaten)
+        Dim FileStream As System.IO.StreamReader = Nothing
         Try
             ' One entry per accepted line, in file order. POA, POT, END and POZ records share this
             ' list and are told apart by Kennzeichen.
             Dim Positionen As New List(Of PositionsDaten)
             Dim AnzahlUeberschriften As Integer = 0
-            Dim FileStream As New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
+            FileStream = New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
 
             ' Peek returns -1 at end of stream, which ends the loop.
             While FileStream.Peek <> -1
@@ -962,7 +963,8 @@ Class UGLsrv
             Return Positionen
         Catch ex As Exception
             ' The message is shown before the exception is rethrown, so the caller sees the dialog
-            ' and then receives the exception as well.
+            ' and then receives the exception as well. The file is closed first.
+            If (Not FileStream Is Nothing) Then FileStream.Close()
             Windows.Forms.MessageBox.Show(ex.Message, "UGL Fehlerhaft - Einlesen nicht möglich", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Throw
         End Try
