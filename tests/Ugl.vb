@@ -8,9 +8,12 @@ Imports Microsoft.Win32
 Friend Module Ugl
 
     Friend Const Schlüssel As String = "HKEY_CURRENT_USER\Software\ALVEDOR Informationssysteme GmbH\bnwin\garriLix"
-    Friend Declare Function seteuid Lib "libc" (uid As Integer) As Integer
-
     Friend ReadOnly Ordner As String = System.IO.Directory.CreateDirectory(System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName())).FullName
+
+    ''' <summary>
+    ''' Lets the test, run as root, act as another user for a while, since root may list any folder.
+    ''' </summary>
+    Friend Declare Function seteuid Lib "libc" (uid As Integer) As Integer
 
     ''' <summary>
     ''' One fixed-column record, 200 characters wide: the code, then pairs of column and text.
