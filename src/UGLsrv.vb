@@ -288,14 +288,14 @@ Class UGLsrv
             ' One entry per accepted line, in file order. POA, POT, END and POZ records share this
             ' list and are told apart by Kennzeichen.
             Dim Positionen As New List(Of PositionsDaten)
-            Dim AnzahlUeberschriften As Integer = 0
+            Dim ZeilenNr As Integer = 0
             FileStream = New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
 
             ' Peek returns -1 at end of stream, which ends the loop.
             While FileStream.Peek <> -1
-                ' Counts every line read, not only headings. It is therefore the 1-based file line
-                ' number used in the error messages and in the first-line test for KOP.
-                AnzahlUeberschriften = AnzahlUeberschriften + 1
+                ' The 1-based file line number, used in the error messages and in the first-line
+                ' test for KOP.
+                ZeilenNr = ZeilenNr + 1
                 Dim line As String = FileStream.ReadLine() 'reading single line
                 Dim zeile As String = Sonstiges.SonderzeichenEntfernen(line)
                 Dim dtPositionen As New PositionsDaten
@@ -308,7 +308,7 @@ Class UGLsrv
                     If (Version = "04.00") Then
 
                         dtPositionen.Kennzeichen = Mid(zeile, 1, 3)
-                        If (dtPositionen.Kennzeichen = "KOP" And AnzahlUeberschriften <> 1) Then
+                        If (dtPositionen.Kennzeichen = "KOP" And ZeilenNr <> 1) Then
                             ' A KOP record that is not the first line of the file becomes a
                             ' heading entry "LSNr <number> vom DD.MM.YYYY". The number comes from
                             ' columns 91-105 and the date from columns 106-113. KOP lines only
@@ -322,56 +322,56 @@ Class UGLsrv
                             Try
                                 dtPositionen.PosNrHw = Sonstiges.NullEntfernen(Mid(zeile, 4, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosNrGH = Sonstiges.NullEntfernen(Mid(zeile, 14, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelNr = Mid(zeile, 24, 15).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 39, 11) <> "           ") Then
                                     dtPositionen.AuftragsMenge = Sonstiges.NullEntfernen(Mid(zeile, 39, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & ZeilenNr)
                             End Try
 
                             Try
                                 dtPositionen.ArtikelBezeichnung1 = Mid(zeile, 50, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelBezeichnung2 = Mid(zeile, 90, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 130, 11) <> "           ") Then
                                     dtPositionen.EinzelpreisBruttoJePE = Sonstiges.NullEntfernen(Mid(zeile, 130, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 141, 1) <> " ") Then
                                     dtPositionen.Preiseinheit = Mid(zeile, 141, 1).Trim()
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 142, 11) <> "           ") Then
                                     dtPositionen.NettoPosWertEP = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 ' Reads the same columns as NettoPosWertEP. Both fields start from
@@ -380,58 +380,58 @@ Class UGLsrv
                                     dtPositionen.NettoPosWertGes = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 153, 5) <> "     ") Then
                                     dtPositionen.Rabatt1 = Sonstiges.NullEntfernen(Mid(zeile, 153, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 158, 5) <> "     ") Then
                                     dtPositionen.Rabatt2 = Sonstiges.NullEntfernen(Mid(zeile, 158, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.LVNr = Mid(zeile, 163, 18).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PositionsKZ = Mid(zeile, 181, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosKennz. in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosKennz. in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosTyp = Mid(zeile, 182, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.TechnischeKlärung = Mid(zeile, 183, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Technische Klärung in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Technische Klärung in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.Mengeneinheit = Mid(zeile, 184, 3).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Einheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Einheit in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 187, 1) <> " ") Then
                                     dtPositionen.PreisKz = Mid(zeile, 187, 1).Trim()
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiskennzeichen in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiskennzeichen in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.LagerKz = Mid(zeile, 188, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Lagerkennzeichen in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Lagerkennzeichen in der Zeile " & ZeilenNr)
                             End Try
 
                             ' The Length > 1 test means a one-character value such as "5" is
@@ -597,104 +597,104 @@ Class UGLsrv
                             Try
                                 dtPositionen.PosNrHw = Sonstiges.NullEntfernen(Mid(zeile, 4, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosNrGH = Sonstiges.NullEntfernen(Mid(zeile, 14, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelNr = Mid(zeile, 24, 15).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 39, 11) <> "           ") Then
                                     dtPositionen.AuftragsMenge = Sonstiges.NullEntfernen(Mid(zeile, 39, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelBezeichnung1 = Mid(zeile, 50, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelBezeichnung2 = Mid(zeile, 90, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 130, 11) <> "           ") Then
                                     dtPositionen.EinzelpreisBruttoJePE = Sonstiges.NullEntfernen(Mid(zeile, 130, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 141, 1) <> " ") Then
                                     dtPositionen.Preiseinheit = Mid(zeile, 141, 1).Trim()
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 142, 11) <> "           ") Then
                                     dtPositionen.NettoPosWertEP = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 142, 11) <> "           ") Then
                                     dtPositionen.NettoPosWertGes = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 153, 5) <> "     ") Then
                                     dtPositionen.Rabatt1 = Sonstiges.NullEntfernen(Mid(zeile, 153, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 158, 5) <> "     ") Then
                                     dtPositionen.Rabatt2 = Sonstiges.NullEntfernen(Mid(zeile, 158, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.LVNr = Mid(zeile, 163, 18).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PositionsKZ = Mid(zeile, 181, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionskennzeichen in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionskennzeichen in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosTyp = Mid(zeile, 182, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 ' Column 183 holds TechnischeKlärung in 04.00. Here it goes to
                                 ' InternReserviert and is not mapped to text.
                                 dtPositionen.InternReserviert = Mid(zeile, 183, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Intern Reserviert in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Intern Reserviert in der Zeile " & ZeilenNr)
                             End Try
 
                             Try
                                 dtPositionen.Mengeneinheit = Mid(zeile, 184, 3).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Mengeneinheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Mengeneinheit in der Zeile " & ZeilenNr)
                             End Try
 
                             Try
@@ -702,7 +702,7 @@ Class UGLsrv
                                 ' in this version.
                                 dtPositionen.Zuschnittdaten = Mid(zeile, 191, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Zuschnittsdaten in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Zuschnittsdaten in der Zeile " & ZeilenNr)
                             End Try
 
                             If (CStr(dtPositionen.AuftragsMenge).Length > 1) Then
@@ -783,7 +783,7 @@ Class UGLsrv
 
                         ' Same heading entry as in 04.00. It only appears when rechnung lets KOP
                         ' lines through.
-                        If (dtPositionen.Kennzeichen = "KOP" And AnzahlUeberschriften <> 1) Then
+                        If (dtPositionen.Kennzeichen = "KOP" And ZeilenNr <> 1) Then
                             dtPositionen.ArtikelBezeichnung1 = "LSNr " + Mid(zeile, 91, 15).Trim + " vom " + Mid(zeile, 112, 2) + "." + Mid(zeile, 110, 2) + "." + Mid(zeile, 106, 4)
                         End If
 
@@ -792,98 +792,98 @@ Class UGLsrv
                             Try
                                 dtPositionen.PosNrHw = Sonstiges.NullEntfernen(Mid(zeile, 4, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr HW in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosNrGH = Sonstiges.NullEntfernen(Mid(zeile, 14, 10).Trim())
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosNr GH in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelNr = Mid(zeile, 24, 15).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Artikelnummer in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 39, 11) <> "           ") Then
                                     dtPositionen.AuftragsMenge = Sonstiges.NullEntfernen(Mid(zeile, 39, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte PosMenge in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelBezeichnung1 = Mid(zeile, 50, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.ArtikelBezeichnung2 = Mid(zeile, 90, 40).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstext in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 130, 11) <> "           ") Then
                                     dtPositionen.EinzelpreisBruttoJePE = Sonstiges.NullEntfernen(Mid(zeile, 130, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Listenpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 141, 1) <> " ") Then
                                     dtPositionen.Preiseinheit = Mid(zeile, 141, 1).Trim()
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Preiseinheit in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 142, 11) <> "           ") Then
                                     dtPositionen.NettoPosWertEP = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Einzelpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 142, 11) <> "           ") Then
                                     dtPositionen.NettoPosWertGes = Sonstiges.NullEntfernen(Mid(zeile, 142, 11).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Netto Gesamtpreis in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 153, 5) <> "     ") Then
                                     dtPositionen.Rabatt1 = Sonstiges.NullEntfernen(Mid(zeile, 153, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 If (Mid(zeile, 158, 5) <> "     ") Then
                                     dtPositionen.Rabatt2 = Sonstiges.NullEntfernen(Mid(zeile, 158, 5).Trim())
                                 End If
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Rabatt in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.LVNr = Mid(zeile, 163, 18).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte LV-Nr. in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PositionsKZ = Mid(zeile, 181, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionskennzeichen in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionskennzeichen in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 dtPositionen.PosTyp = Mid(zeile, 182, 1).Trim()
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Positionstyp in der Zeile " & ZeilenNr)
                             End Try
                             Try
                                 ' Not trimmed in this version, so the three characters keep any
                                 ' padding.
                                 dtPositionen.Mengeneinheit = Mid(zeile, 184, 3)
                             Catch ex As Exception
-                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Mengeneinheit in der Zeile " & AnzahlUeberschriften)
+                                Throw New ArgumentException("Ungültiges Zeichen in der Spalte Mengeneinheit in der Zeile " & ZeilenNr)
                             End Try
 
                             If (CStr(dtPositionen.AuftragsMenge).Length > 1) Then
