@@ -249,9 +249,9 @@ Class UGLsrv
         Try
             Dim dtAdressdaten As New AdressDaten()
             'Lesen der Adressdaten und unsortierte Speicherung in das Struct Adressdaten
-            Dim FileStream As New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
-            Do While FileStream.Peek <> -1
-                Dim line As String = FileStream.ReadLine() 'reading single line
+            Dim Reader As New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
+            Do While Reader.Peek <> -1
+                Dim line As String = Reader.ReadLine() 'reading single line
                 Dim zeile As String = Sonstiges.SonderzeichenEntfernen(line)
                 ' Only the first ADR record is used, and the loop stops there. If no ADR record
                 ' exists, the returned AdressDaten is left empty.
@@ -275,7 +275,7 @@ Class UGLsrv
                     Exit Do
                 End If
             Loop
-            FileStream.Close()
+            Reader.Close()
             ' Returned even when no ADR line was found. All fields are then at their defaults.
             Return dtAdressdaten
         Catch ex As Exception
@@ -283,20 +283,20 @@ Class UGLsrv
         End Try
     End Function
     Friend Function ReadPositionen(ByVal UGLPfad As String, ByVal Version As String) As List(Of PositionsDaten)
-        Dim FileStream As System.IO.StreamReader = Nothing
+        Dim Reader As System.IO.StreamReader = Nothing
         Try
             ' One entry per accepted line, in file order. POA, POT, END and POZ records share this
             ' list and are told apart by Kennzeichen.
             Dim Positionen As New List(Of PositionsDaten)
             Dim ZeilenNr As Integer = 0
-            FileStream = New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
+            Reader = New System.IO.StreamReader(UGLPfad, System.Text.Encoding.GetEncoding(437))
 
             ' Peek returns -1 at end of stream, which ends the loop.
-            While FileStream.Peek <> -1
+            While Reader.Peek <> -1
                 ' The 1-based file line number, used in the error messages and in the first-line
                 ' test for KOP.
                 ZeilenNr = ZeilenNr + 1
-                Dim line As String = FileStream.ReadLine() 'reading single line
+                Dim line As String = Reader.ReadLine() 'reading single line
                 Dim zeile As String = Sonstiges.SonderzeichenEntfernen(line)
                 Dim dtPositionen As New PositionsDaten
                 ' rechnung holds whatever the last ReadKopfdaten call on this instance left, so
@@ -958,13 +958,13 @@ Class UGLsrv
                 End If
 
             End While
-            FileStream.Close()
+            Reader.Close()
             ' An empty list means no line matched the filter for a supported version.
             Return Positionen
         Catch ex As Exception
             ' The message is shown before the exception is rethrown, so the caller sees the dialog
             ' and then receives the exception as well. The file is closed first.
-            If (Not FileStream Is Nothing) Then FileStream.Close()
+            If (Not Reader Is Nothing) Then Reader.Close()
             Windows.Forms.MessageBox.Show(ex.Message, "UGL Fehlerhaft - Einlesen nicht möglich", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Throw
         End Try
