@@ -75,7 +75,7 @@ Friend Class PositionsDaten
     Public Property Infotext2 As String
     Public Property Infotext3 As String
 
-    Public Property Zusatstext1 As String 'Zusatztexte beim Angebot Übergabeformat V4.08
+    Public Property Zusatztext1 As String 'Zusatztexte beim Angebot Übergabeformat V4.08
     Public Property Zusatztext2 As String
     Public Property Zusatztext3 As String
     Public Property Zusatztext4 As String
@@ -108,7 +108,7 @@ Friend Class PositionsDaten
                 ' Infotext1 "A", Infotext2 empty, Infotext3 "C" gives "A  C".
                 Return Infotext1 & " " & Infotext2 & " " & Infotext3
             ElseIf Kennzeichen = "END" Then
-                Return Zusatstext1 & " " & Zusatztext2 & " " & Zusatztext3 & " " & Zusatztext4
+                Return Zusatztext1 & " " & Zusatztext2 & " " & Zusatztext3 & " " & Zusatztext4
             ElseIf Kennzeichen = "KOP" Then
                 Return ArtikelBezeichnung1
             Else

@@ -525,7 +525,7 @@ Class UGLsrv
                         ' END lines hold four free-text blocks of 40 characters each and no
                         ' position numbers.
                         If (dtPositionen.Kennzeichen = "END") Then
-                            dtPositionen.Zusatstext1 = Mid(zeile, 4, 40).Trim()
+                            dtPositionen.Zusatztext1 = Mid(zeile, 4, 40).Trim()
                             dtPositionen.Zusatztext2 = Mid(zeile, 44, 40).Trim()
                             dtPositionen.Zusatztext3 = Mid(zeile, 84, 40).Trim()
                             dtPositionen.Zusatztext4 = Mid(zeile, 124, 40).Trim()
@@ -766,7 +766,7 @@ Class UGLsrv
                             dtPositionen.LVNr = Mid(zeile, 144, 161).Trim()
                         End If
                         If (dtPositionen.Kennzeichen = "END") Then
-                            dtPositionen.Zusatstext1 = Mid(zeile, 4, 40).Trim()
+                            dtPositionen.Zusatztext1 = Mid(zeile, 4, 40).Trim()
                             dtPositionen.Zusatztext2 = Mid(zeile, 44, 40).Trim()
                             dtPositionen.Zusatztext3 = Mid(zeile, 84, 40).Trim()
                             dtPositionen.Zusatztext4 = Mid(zeile, 124, 40).Trim()
@@ -947,7 +947,7 @@ Class UGLsrv
                             dtPositionen.LVNr = Mid(zeile, 144, 161).Trim()
                         End If
                         If (dtPositionen.Kennzeichen = "END") Then
-                            dtPositionen.Zusatstext1 = Mid(zeile, 4, 40).Trim()
+                            dtPositionen.Zusatztext1 = Mid(zeile, 4, 40).Trim()
                             dtPositionen.Zusatztext2 = Mid(zeile, 44, 40).Trim()
                             dtPositionen.Zusatztext3 = Mid(zeile, 84, 40).Trim()
                             dtPositionen.Zusatztext4 = Mid(zeile, 124, 40).Trim()

@@ -55,7 +55,7 @@ Public Class RegelnTests
     Public Sub Positionstext()
         Dim texte = {"POA", "POZ", "POZ", "POT", "END", "KOP", "ADR", " POA", Nothing}.Select(Function(k) New PositionsDaten With {
             .Kennzeichen = k, .ArtikelBezeichnung1 = "A", .ArtikelBezeichnung2 = "B", .Zuschlagstyp = "Kupfer", .Zuschlagsbezeichnung = If(k = "POZ", "DEL", Nothing),
-            .Infotext1 = "I1", .Infotext3 = "I3", .Zusatstext1 = "Z1", .Zusatztext2 = "Z2", .Zusatztext3 = "Z3", .Zusatztext4 = "Z4"}).ToList()
+            .Infotext1 = "I1", .Infotext3 = "I3", .Zusatztext1 = "Z1", .Zusatztext2 = "Z2", .Zusatztext3 = "Z3", .Zusatztext4 = "Z4"}).ToList()
         texte(2).Zuschlagsbezeichnung = Nothing
         Assert.Equal({"A B", "Kupfer / DEL", "Kupfer", "I1  I3", "Z1 Z2 Z3 Z4", "A", "", "", ""}, texte.Select(Function(p) p.Positionstext))
     End Sub
