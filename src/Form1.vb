@@ -392,7 +392,7 @@ Public Class Form1
         Next
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles pbALVEDORLogo.Click
+    Private Sub pbALVEDORLogo_Click(sender As Object, e As EventArgs) Handles pbALVEDORLogo.Click
         Process.Start("http://www.seldevik.de/")
     End Sub
 End Class
