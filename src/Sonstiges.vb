@@ -26,20 +26,19 @@ Class Sonstiges
 		Try
 			' No replacement result is searched for again, so order does not matter. PosZ must not
 			' be Nothing.
-			Dim Pruefstring As String = PosZ.Replace("ⁿ", "ü")
-			Dim Pruefstring1 As String = Pruefstring.Replace("÷", "ö")
-			Dim Pruefstring2 As String = Pruefstring1.Replace("Σ", "ä")
-			Dim Pruefstring3 As String = Pruefstring2.Replace("─", "Ä")
-			Dim Pruefstring4 As String = Pruefstring3.Replace("▄", "Ü")
-			Dim Pruefstring5 As String = Pruefstring4.Replace("╓", "Ö")
-			Dim Pruefstring6 As String = Pruefstring5.Replace("▀", "ß")
-			Dim Pruefstring7 As String = Pruefstring6.Replace("░", "°")
-			Dim Pruefstring8 As String = Pruefstring7.Replace("▓", "²")
-			Dim Pruefstring9 As String = Pruefstring8.Replace("│", "³")
-			Dim Pruefstring10 As String = Pruefstring9.Replace("┤", "´")
-			Dim Pruefstring11 As String = Pruefstring10.Replace("Ç", "€")
+			PosZ = PosZ.Replace("ⁿ", "ü")
+			PosZ = PosZ.Replace("÷", "ö")
+			PosZ = PosZ.Replace("Σ", "ä")
+			PosZ = PosZ.Replace("─", "Ä")
+			PosZ = PosZ.Replace("▄", "Ü")
+			PosZ = PosZ.Replace("╓", "Ö")
+			PosZ = PosZ.Replace("▀", "ß")
+			PosZ = PosZ.Replace("░", "°")
+			PosZ = PosZ.Replace("▓", "²")
+			PosZ = PosZ.Replace("│", "³")
+			PosZ = PosZ.Replace("┤", "´")
+			PosZ = PosZ.Replace("Ç", "€")
 
-			PosZ = Pruefstring11
 			Return PosZ
 
 		Catch Ex As Exception
