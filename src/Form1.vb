@@ -106,15 +106,13 @@ Public Class Form1
 #End Region
 
     Private Sub SchaltflächenPositionieren()
-        Dim cnt_d As Integer = 30
-        Dim cnt_l As Integer = 42
-        Dim cnt_h As Integer = 55
-        Dim cnt_r As Integer = 5
+        Dim abstandUnten As Integer = 55
+        Dim abstandRechts As Integer = 5
         Dim btnPosX As Integer
         ' Pins the button 5 px from the right and 55 px from the bottom edge. For example, a
         ' client area of 1200 x 730 and a width of 113 give (1082, 675).
-        btnPosX = ClientSize.Width - btnSchließen.Width - cnt_r
-        btnSchließen.Location = New Point(btnPosX, ClientSize.Height - cnt_h)
+        btnPosX = ClientSize.Width - btnSchließen.Width - abstandRechts
+        btnSchließen.Location = New Point(btnPosX, ClientSize.Height - abstandUnten)
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
