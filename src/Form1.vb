@@ -135,15 +135,11 @@ Public Class Form1
             If (My.Application.CommandLineArgs(0)) IsNot Nothing Then
                 Dim BefehlszeilenPfad As String
                 Dim BefehlszeilenDatei As String
-                Dim Extension As String
                 Dim pfadlänge As Integer
                 Dim DateiName As String
 
                 BefehlszeilenPfad = My.Application.CommandLineArgs(0)
                 BefehlszeilenDatei = My.Application.CommandLineArgs(0)
-
-                'Dateiendung ermitteln
-                Extension = System.IO.Path.GetExtension(BefehlszeilenPfad)
 
                 'Befehlszeilen-pfad ermitteln
                 Sonstiges.BackslashEntfernen(BefehlszeilenPfad, pfadlänge)
@@ -383,9 +379,7 @@ Public Class Form1
         End Try
         For Each filename In filenames
             Dim DateiName As String = ""
-            Dim Extension As String = ""
             DateiName = My.Computer.FileSystem.GetName(filename)
-            Extension = System.IO.Path.GetExtension(filename)
             lbDateien.Items.Add(DateiName)
         Next
     End Sub
