@@ -6,15 +6,15 @@ Public Class Form1
     ''' <summary>
     ''' Size in bytes of the last selected file, set in fülleKopfDat.
     ''' </summary>
-    Dim pruef As Long
+    Dim dateigröße As Long
     ''' <summary>
     ''' Whether the selected file is to be read, set in fülleKopfDat.
     ''' </summary>
-    Dim jaNein As Boolean = True
+    Dim einlesen As Boolean = True
     ''' <summary>
     ''' True while the invoice layout is shown, set in fülleKopfDat.
     ''' </summary>
-    Dim rgd As Boolean = False
+    Dim rechnung As Boolean = False
 
 #Region " Einstellungen "
     ''' <summary>
@@ -197,9 +197,9 @@ Public Class Form1
             ' Clearing the list for another folder raises this event with nothing selected.
             If lbDateien.SelectedItem Is Nothing Then Exit Sub
             fülleKopfDat()
-            ' jaNein and rgd are both set by fülleKopfDat, so it has to run before this check and
-            ' before fülleAdressDat.
-            If jaNein Then
+            ' einlesen and rechnung are both set by fülleKopfDat, so it has to run before this check
+            ' and before fülleAdressDat.
+            If einlesen Then
                 fülleAdressDat()
                 füllePosListe()
                 Dim regAddFilesKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software") _
@@ -212,7 +212,7 @@ Public Class Form1
             Else
                 ' An empty file gets a message. A large file the user declined ends here without
                 ' one.
-                If pruef < 1 Then
+                If dateigröße < 1 Then
                     MessageBox.Show("Die Datei hat 0 KB und kann deswegen nicht eingelesen werden.", "Fehlerhafte Datei", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
@@ -226,23 +226,23 @@ Public Class Form1
     Private Sub fülleKopfDat()
         Dim antwort As String = String.Empty
         Dim dateiname As String = tbUglPfad.Text & "\" & lbDateien.SelectedItem.ToString
-        pruef = My.Computer.FileSystem.GetFileInfo(dateiname).Length
+        dateigröße = My.Computer.FileSystem.GetFileInfo(dateiname).Length
         ' Sizes are in bytes. Files up to 1000000 are read directly, larger files ask first, and
         ' empty files are refused.
-        If pruef < 1000000 And pruef > 1 Then
-            jaNein = True
-        ElseIf pruef > 1000000 Then
+        If dateigröße < 1000000 And dateigröße > 1 Then
+            einlesen = True
+        ElseIf dateigröße > 1000000 Then
             antwort = CStr(MessageBox.Show("Die ausgewählte Datei ist größer als eine gewöhnliche UGL Datei." & vbCrLf _
                                            & "Der Einlesevorgang kann einige Zeit in anspruch nehmen." & vbCrLf _
                                            & "Möchten Sie die Datei trotzdem einlesen?", "UGL Viewer", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
             ' CStr yields the numeric value of the DialogResult. DialogResult.Yes and vbYes are
             ' both 6, so the comparison holds.
             If antwort = vbYes Then
-                jaNein = True
-            Else jaNein = False
+                einlesen = True
+            Else einlesen = False
             End If
-        ElseIf pruef < 1 Then
-            jaNein = False
+        ElseIf dateigröße < 1 Then
+            einlesen = False
             Exit Sub
         End If
         ' Each of the three reads passes the version read again from the same file.
@@ -250,7 +250,7 @@ Public Class Form1
         ' For invoices and credit notes the address group shows totals instead. The boxes move to
         ' x=127 to make room for the longer labels, and back to 72 otherwise.
         If kpfdat.AnfrageArt = "Rechnung" Or kpfdat.AnfrageArt = "Gutschrift" Then
-            rgd = True
+            rechnung = True
             gbAdressdaten.Text = "Rechnungsdaten"
             lblName1.Text = "Brutto-RechBetrag:"
             lblName2.Text = "MwSt-Betrag:"
@@ -271,7 +271,7 @@ Public Class Form1
             lblSkonto.Visible = True
             tbSkonto.Visible = True
         Else
-            rgd = False
+            rechnung = False
             gbAdressdaten.Text = "Adressdaten"
             lblName1.Text = "Name1:"
             lblName2.Text = "Name2:"
@@ -293,7 +293,7 @@ Public Class Form1
             tbSkonto.Visible = False
         End If
 
-        If jaNein Then
+        If einlesen Then
             tbKundenNr.Text = kpfdat.KundenNr
             tbLieferantenNr.Text = kpfdat.LieferantenNr
             tbAnfrageart.Text = kpfdat.AnfrageArt
@@ -305,7 +305,7 @@ Public Class Form1
             tbVersion.Text = kpfdat.VersionsNr
             tbSachbearbeiter.Text = kpfdat.Sachbearbeiter
             tbVorgangsDat.Text = kpfdat.VorgangsDat
-            If rgd Then
+            If rechnung Then
             tbName1.Text = kpfdat.Brutto & " €"
             tbName2.Text = kpfdat.MwSt & " €"
                 tbName3.Text = kpfdat.MwStProzent & " %"
@@ -329,7 +329,7 @@ Public Class Form1
         Dim adrTemp As AdressDaten = UGLServer.ReadAdressdaten(dateiname, UGLServer.ReadVersion(dateiname))
         ' For invoices and credit notes these boxes already hold the totals, so they are not
         ' overwritten. The address is still read before this check.
-        If rgd Then Exit Sub
+        If rechnung Then Exit Sub
         tbName1.Text = adrTemp.Name1
         tbName2.Text = adrTemp.Name2
         tbName3.Text = adrTemp.Name3
