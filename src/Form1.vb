@@ -22,10 +22,10 @@ Public Class Form1
     ''' </summary>
     Private Sub FensterpositionSpeichern()
         Dim pos As String = ""
-        Dim regAddFilesKey As RegistryKey = Nothing
+        Dim regProgrammKey As RegistryKey = Nothing
         Try
             pos = "Programm-Schlüssel öffnen"
-            regAddFilesKey = Registry.CurrentUser.CreateSubKey("Software") _
+            regProgrammKey = Registry.CurrentUser.CreateSubKey("Software") _
                 .CreateSubKey("ALVEDOR Informationssysteme GmbH") _
                 .CreateSubKey("bnwin") _
                 .CreateSubKey("garriLix", RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -33,21 +33,21 @@ Public Class Form1
             ' maximized window keeps its last restored size.
             If Me.WindowState <> FormWindowState.Minimized Then
                 pos = "WindowState in die Registry speichern"
-                regAddFilesKey.SetValue(Me.Name & ".WindowState", CInt(Me.WindowState))
+                regProgrammKey.SetValue(Me.Name & ".WindowState", CInt(Me.WindowState))
             End If
             If Me.WindowState = FormWindowState.Normal Then
                 pos = "Form-Einstellungen in die Registry speichern"
-                regAddFilesKey.SetValue(Me.Name & ".Size",
+                regProgrammKey.SetValue(Me.Name & ".Size",
                     CStr(Me.Top) & ";" & CStr(Me.Left) & ";" &
                     CStr(Me.Height) & ";" & CStr(Me.Width))
             End If
-            regAddFilesKey.Close()
-            regAddFilesKey = Nothing
+            regProgrammKey.Close()
+            regProgrammKey = Nothing
         Catch ex As Exception
             ' Errors are dropped without a message so that closing the form is never held up.
-            If (Not regAddFilesKey Is Nothing) Then
-            regAddFilesKey.Close()
-            regAddFilesKey = Nothing
+            If (Not regProgrammKey Is Nothing) Then
+            regProgrammKey.Close()
+            regProgrammKey = Nothing
             End If
         End Try
     End Sub
@@ -57,18 +57,18 @@ Public Class Form1
     ''' </summary>
     Private Sub FensterpositionAuslesen()
         Dim pos As String = ""
-        Dim regAddFilesKey As RegistryKey = Nothing
+        Dim regProgrammKey As RegistryKey = Nothing
         Dim keyVal As String = ""
         Try
             pos = "Programm-Schlüssel öffnen"
-            regAddFilesKey = Registry.CurrentUser.CreateSubKey("Software") _
+            regProgrammKey = Registry.CurrentUser.CreateSubKey("Software") _
                 .CreateSubKey("ALVEDOR Informationssysteme GmbH") _
                 .CreateSubKey("bnwin") _
                 .CreateSubKey("garriLix", RegistryKeyPermissionCheck.ReadWriteSubTree)
             pos = "Form-Einstellungen aus der Registry lesen"
             ' The current bounds serve as default, so the first start keeps the designer layout.
             ' The stored format is "Top;Left;Height;Width", e.g. "100;200;768;1024".
-            keyVal = regAddFilesKey.GetValue(Me.Name & ".Size",
+            keyVal = regProgrammKey.GetValue(Me.Name & ".Size",
                 CStr(Me.Top) & ";" & CStr(Me.Left) & ";" &
                 CStr(Me.Height) & ";" & CStr(Me.Width)).ToString()
             Dim c() As String = Split(keyVal, ";")
@@ -79,7 +79,7 @@ Public Class Form1
             If CInt(c(2)) < Me.MinimumSize.Height Then Me.Height = Me.MinimumSize.Height Else Me.Height = CInt(c(2))
             If CInt(c(3)) < Me.MinimumSize.Width Then Me.Width = Me.MinimumSize.Width Else Me.Width = CInt(c(3))
             pos = "WindowState aus der Registry lesen"
-            Me.WindowState = CInt(regAddFilesKey.GetValue(Me.Name & ".WindowState", Me.WindowState))
+            Me.WindowState = CInt(regProgrammKey.GetValue(Me.Name & ".WindowState", Me.WindowState))
             If Me.WindowState = FormWindowState.Minimized Then Me.WindowState = FormWindowState.Normal 'verhindert Start als Icon
             ' With a single screen, a Left beyond its width comes from a second monitor, so one
             ' screen width is subtracted. For example, Left 2000 on a 1920 screen becomes 80.
@@ -90,15 +90,15 @@ Public Class Form1
             End If
             If Me.Left < 0 Then Me.Left = 0
             If Me.Top < 0 Then Me.Top = 0
-            regAddFilesKey.Close()
-            regAddFilesKey = Nothing
+            regProgrammKey.Close()
+            regProgrammKey = Nothing
         Catch ex As Exception
             ' pos names the step that failed.
             MessageBox.Show("Fehler beim Lesen der Einstellungen aus der Registry!" & vbCrLf _
                 & "Bei: " & pos, "Programmeinstellungen lesen", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            If (Not regAddFilesKey Is Nothing) Then
-                regAddFilesKey.Close()
-                regAddFilesKey = Nothing
+            If (Not regProgrammKey Is Nothing) Then
+                regProgrammKey.Close()
+                regProgrammKey = Nothing
             End If
         End Try
     End Sub
@@ -175,7 +175,7 @@ Public Class Form1
     End Sub
 
     Private Sub btnAuswahl_Click(sender As Object, e As EventArgs) Handles btnAuswahl.Click
-        Dim regAddFilesKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software") _
+        Dim regProgrammKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software") _
             .CreateSubKey("ALVEDOR Informationssysteme GmbH") _
             .CreateSubKey("bnwin") _
             .CreateSubKey("garriLix", RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -185,9 +185,9 @@ Public Class Form1
             LeseDateien()
             ' Right after LeseDateien nothing is selected, so SelectedItem is Nothing and only the
             ' folder is stored.
-            regAddFilesKey.SetValue("LetzterPfad", tbUglPfad.Text & lbDateien.SelectedItem, RegistryValueKind.String)
+            regProgrammKey.SetValue("LetzterPfad", tbUglPfad.Text & lbDateien.SelectedItem, RegistryValueKind.String)
         End If
-        regAddFilesKey.Close()
+        regProgrammKey.Close()
     End Sub
 
     Private Sub lbDateien_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbDateien.SelectedIndexChanged
@@ -202,13 +202,13 @@ Public Class Form1
             If einlesen Then
                 fülleAdressDat()
                 füllePosListe()
-                Dim regAddFilesKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software") _
+                Dim regProgrammKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software") _
                     .CreateSubKey("ALVEDOR Informationssysteme GmbH") _
                     .CreateSubKey("bnwin") _
                     .CreateSubKey("garriLix", RegistryKeyPermissionCheck.ReadWriteSubTree)
                 ' The selection is stored only when the file was read.
-                regAddFilesKey.SetValue("AusgewähltesItem", CStr(lbDateien.SelectedItem), RegistryValueKind.String)
-                regAddFilesKey.Close()
+                regProgrammKey.SetValue("AusgewähltesItem", CStr(lbDateien.SelectedItem), RegistryValueKind.String)
+                regProgrammKey.Close()
             Else
                 ' An empty file gets a message. A large file the user declined ends here without
                 ' one.
